@@ -1,0 +1,104 @@
+''' <summary>
+''' One worker: it takes videos from the shared list and searches each one's rank, reporting through
+''' events.
+''' </summary>
+Public Class RankWorker
+    Implements IDisposable
+    Public ReadOnly Property Index As Integer
+    Public Property Paused As Boolean
+    Public Property Active As Boolean
+    Public Property Video As Video
+
+    Public Delegate Sub IncomingURLEventHandler(ByVal Sender As RankWorker, ByVal URL As String)
+    Public Event IncomingURL As IncomingURLEventHandler
+    Public Delegate Sub IncomingStatusEventHandler(ByVal Sender As RankWorker, ByVal Status As String)
+    Public Event IncomingStatus As IncomingStatusEventHandler
+    Public Delegate Sub IncomingRankEventHandler(ByVal Sender As RankWorker, ByVal Rank As Integer)
+    Public Event IncomingRank As IncomingRankEventHandler
+    Public Enum ProgramSTATUS
+        FINISHED
+        ACTIVE
+        INACTIVE
+    End Enum
+    Public Delegate Sub IncomingProgramStatusEventHandler(ByVal Sender As RankWorker, ByVal Status As ProgramSTATUS)
+    Public Event IncomingProgramStatus As IncomingProgramStatusEventHandler
+    Private VideoRank As VideoRank = Nothing
+    Public Sub New(ByVal threadIndex As Integer)
+        _Index = threadIndex
+    End Sub
+    Private Sub NextVideo()
+        ' The lock stops workers that take items at the same time from interleaving.
+        SyncLock Program.VideoList
+            Me.Video = Program.VideoList.GetItem(True)
+        End SyncLock
+        If IsNothing(Me.Video) Then : Exit Sub : End If
+        ' Several workers increment this, and Begin stops once it reaches the list count.
+        Threading.Interlocked.Increment(Program.VideoIndex)
+        RaiseEvent IncomingURL(Me, Me.Video.URL)
+    End Sub
+
+    Public Sub Begin()
+        Me.Active = True : Me.Paused = False
+        RaiseEvent IncomingProgramStatus(Me, ProgramSTATUS.ACTIVE)
+        While Me.Active
+            If Program.VideoIndex >= Program.VideoList.Count Then : RaiseEvent IncomingProgramStatus(Me, ProgramSTATUS.FINISHED) : Exit While
+            ElseIf Me.Paused Then : RaiseEvent IncomingStatus(Me, "Paused.")
+                ' Polls every 500 ms; once resumed, the loop goes on to search.
+                While Me.Paused : Threading.Thread.Sleep(500) : End While
+            ElseIf Not Me.Active Then
+                Me.VideoRank.Active = False : RaiseEvent IncomingStatus(Me, "Inactive.") : Exit While
+            End If
+            If IsNothing(Me.Video) Then : NextVideo() : End If
+            Search(Me.Video)
+        End While
+        RaiseEvent IncomingStatus(Me, "Inactive.")
+        Me.Active = False : Me.Paused = False
+    End Sub
+
+    Private Sub Search(ByVal Video As Video)
+        Me.VideoRank = New VideoRank
+        With Me.VideoRank
+            .Keyword = Video.Keyword
+            ' The URL must contain "?v="; the ID is the text after the first one, e.g.
+            ' "watch?v=abc" gives "abc".
+            .VideoID = Split(Video.URL, "?v=")(1)
+        End With
+        ' A new handler is added for each search.
+        AddHandler Me.VideoRank.Status, AddressOf HandleStatus
+        Dim r As VideoRank.Result = Me.VideoRank.Search()
+        ' A video is replaced only once ranked; otherwise the same video is searched again on the
+        ' next pass.
+        If r.Ranked Then : RaiseEvent IncomingRank(Me, Me.VideoRank.CurrentRank) : NextVideo() : End If
+    End Sub
+
+    Private Sub HandleStatus(ByVal Sender As VideoRank, ByVal Status As String)
+        RaiseEvent IncomingStatus(Me, Status)
+    End Sub
+    Private Sub HandleURL(ByVal Sender As VideoRank, ByVal URL As String)
+        RaiseEvent IncomingURL(Me, URL)
+    End Sub
+    Private Sub HandleRank(ByVal Sender As VideoRank, ByVal Rank As Integer)
+        RaiseEvent IncomingRank(Me, Rank) : Sender.Active = False
+        RemoveHandler Sender.Status, AddressOf HandleStatus
+    End Sub
+#Region "IDisposable Support"
+    Private disposedValue As Boolean ' To detect redundant calls
+
+    ' IDisposable
+    Protected Overridable Sub Dispose(disposing As Boolean)
+        If Not Me.disposedValue Then
+            If disposing Then
+                ' Disposing takes the worker out of the shared thread list.
+                Program.ThreadList.Remove(Me)
+            End If
+        End If
+        Me.disposedValue = True
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dispose(True)
+        GC.SuppressFinalize(Me)
+    End Sub
+#End Region
+
+End Class
