@@ -205,6 +205,7 @@ Friend Module Extensions
     ''' </summary>
     ''' <param name="Source">The List or Queue to get an item from</param>
     ''' <param name="AddBack">Specifies whether or not to add the source back into the list, applies to Lists only</param>
+    <System.Runtime.CompilerServices.Extension()> _
     Public Function GetItem(ByVal Source As Object, ByVal AddBack As Boolean, Optional ByVal Random As Boolean = False) As Object
         ' Result starts as String.Empty for a List(Of String) and Nothing otherwise, so an empty
         ' string list yields "" rather than Nothing.

@@ -94,8 +94,8 @@ Public Class frmUpdate
                     ' Kick off the download.
                     DownloadFile(httpResponse.Html)
                 Else
-                    ' Make the main form visible
-                    FormCommand(frmMain, "open")
+                    ' Make the main form visible; frmMain is read on the UI thread, whose default instance this is
+                    Invoke(Sub() FormCommand(frmMain, "open"))
 
                     FormCommand(Me, "close")
                 End If
@@ -139,7 +139,7 @@ Public Class frmUpdate
                 Dim updateVer As String = String.Format("{0}\{1}", sender.OutputPath, sender.OutputFilename)
                 UpdateApp(updateVer)
 
-            Case FileDownload.StatusID.Error
+            Case FileDownload.StatusID.FAILED
                 Application.Exit()
         End Select
     End Sub
