@@ -68,7 +68,7 @@ Public Class RankWorker
         Dim r As VideoRank.Result = Me.VideoRank.Search()
         ' A video is replaced only once ranked; otherwise the same video is searched again on the
         ' next pass.
-        If r.Ranked Then : RaiseEvent IncomingRank(Me, Me.VideoRank.CurrentRank) : NextVideo() : End If
+        If r.Ranked Then : Video.Rank = Me.VideoRank.CurrentRank : RaiseEvent IncomingRank(Me, Me.VideoRank.CurrentRank) : NextVideo() : End If
     End Sub
 
     Private Sub HandleStatus(ByVal Sender As VideoRank, ByVal Status As String)
@@ -88,8 +88,9 @@ Public Class RankWorker
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
-                ' Disposing takes the worker out of the shared thread list.
+                ' Disposing takes the worker out of the shared thread list and stops its search.
                 Program.ThreadList.Remove(Me)
+                If Not IsNothing(Me.VideoRank) Then Me.VideoRank.Active = False
             End If
         End If
         Me.disposedValue = True

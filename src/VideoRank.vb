@@ -35,7 +35,7 @@ Public Class VideoRank
                 .Proxy = UsedProxy
                 .SendCookies = True
                 .StoreCookies = True
-                .TimeOut = 30000
+                .TimeOut = Program.ConnectionTimeout * 1000
             End With
 
             Active = True

@@ -323,6 +323,7 @@ Public Class frmMain
 
                 DisposeThreads()
                 lstActivity.Items.Clear()
+                Program.ConnectionTimeout = Me.Settings.ConnectionTimeout
 
                 'Start.
                 For I As Int32 = 0 To Me.Settings.ThreadCount - 1
