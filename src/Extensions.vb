@@ -966,7 +966,7 @@ Friend Module Extensions
                                  "z", "A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "M", "N", "O", "P", "Q", "R", "S", "T", "U", "V", "W", "X", "Y", "X"}
         Dim LOU As Integer = UBound(Letters)
         For i As Integer = 1 To length
-            Builder.Append(Letters(Int(Rnd() * LOU)))
+            Builder.Append(Letters(GetRandom(0, LOU)))
         Next
         Return Builder.ToString
     End Function

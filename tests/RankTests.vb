@@ -25,6 +25,18 @@ Public Class RankTests
     End Sub
 
     <Fact>
+    Public Sub StartUsesTheThreadCountSetting()
+        SaveSettings(1, 5)
+        Dim Found As List(Of String) = Matches("pasta")
+        SaveVideo(Found(0), "pasta") : SaveVideo(Found(1), "pasta")
+        Using Main As frmMain = ShowMain()
+            Main.tsbStart.PerformClick()
+            Assert.Equal(1, Main.lstActivity.Items.Count)
+            Assert.True(PumpUntil(Function() Main.tsslStatus.Text = "Finished."))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SearchesGiveUpAfterTheConnectionTimeoutSet()
         SaveSettings(1, 1) : SaveVideo("abc", "guitar")
         Dim Silent As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 18767)

@@ -22,4 +22,64 @@ Public Class VideoListTests
             Assert.Equal("2", Main.tsslVideos.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AddCreatesTheVideoItsFileAndARow()
+        Using Main As frmMain = ShowMain()
+            Dim Add As New frmAddVideo With {.FormSender = Main}
+            Add.Show()
+            Add.txtURL.Text = "https://www.youtube.com/watch?v=xyz" : Add.txtKeyword.Text = "guitar lesson" : Add.txtMaxPages.Text = "4"
+            Add.btnOK.PerformClick()
+            Assert.True(Add.IsDisposed)
+            Dim V As Video = Program.VideoList.Single()
+            Assert.True(File.Exists(Path.Combine(Program.VideoPath, V.Filename & ".xml")))
+            Assert.Equal("guitar lesson", Main.lstVideos.Items(0).SubItems(2).Text)
+            Assert.Equal("1", Main.tsslVideos.Text)
+        End Using
+        Using Again As frmMain = ShowMain()
+            Assert.Equal(4, Program.VideoList.Single().MaxPages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RemoveDeletesTheCheckedVideosOrAllWhenNoneIsChecked()
+        SaveVideo("aaa", "one") : SaveVideo("bbb", "two") : SaveVideo("ccc", "three")
+        Using Main As frmMain = ShowMain()
+            Main.lstVideos.Items(1).Checked = True
+            Dim Removed As String = Program.VideoList(1).Filename
+            Assert.Equal("Remove (1)", Main.tsbRemove.Text)
+            Main.tsbRemove.PerformClick()
+            Assert.Equal(2, Main.lstVideos.Items.Count)
+            Assert.DoesNotContain(Removed, Program.VideoList.Select(Function(v) v.Filename))
+            Assert.False(File.Exists(Path.Combine(Program.VideoPath, Removed & ".xml")))
+            Main.tsbRemove.PerformClick()
+            Assert.Empty(Program.VideoList)
+            Assert.Equal(0, Main.lstVideos.Items.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CheckAllChecksEveryRowAndUncheckAllClearsThem()
+        SaveVideo("aaa", "one") : SaveVideo("bbb", "two")
+        Using Main As frmMain = ShowMain()
+            Main.tsbCheckAll.PerformClick()
+            Assert.Equal(2, Main.lstVideos.CheckedItems.Count)
+            Assert.Equal("Uncheck All", Main.tsbCheckAll.Text)
+            Main.tsbCheckAll.PerformClick()
+            Assert.Equal(0, Main.lstVideos.CheckedItems.Count)
+            Assert.Equal("Check All", Main.tsbCheckAll.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SettingsShowInTheMenuAndAreSavedOnClose()
+        SaveSettings(2, 7)
+        Using Main As frmMain = ShowMain()
+            Assert.Equal("Set simultaneous threads (2)...", Main.SetSimultaneousThreads5ToolStripMenuItem.Text)
+            Assert.Equal("Set connection timeout (7)...", Main.SetConnectionTimeout30ToolStripMenuItem.Text)
+            File.Delete(Program.ConfigPath)
+            Main.Close()
+        End Using
+        Assert.Contains("<ConnectionTimeout>7</ConnectionTimeout>", File.ReadAllText(Program.ConfigPath))
+    End Sub
 End Class
