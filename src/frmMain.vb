@@ -118,8 +118,8 @@ Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' The row position must match the video's position in Program.VideoList, because IncomingRank
-    ''' and tsbRemove_Click map between them by index. The total shown comes from Program.VideoList,
+    ''' The row's Tag holds its video for tsbRemove_Click; IncomingRank finds the row by Video.Index.
+    ''' The total shown comes from Program.VideoList,
     ''' not from the rows.
     ''' </summary>
     Public Sub AddVideoToList(ByVal Video As Video)
@@ -129,6 +129,7 @@ Public Class frmMain
         With Item
             ' Without this, the per-subitem colour and underline below are ignored.
             .UseItemStyleForSubItems = False
+            .Tag = Video
 
             'Url.
             .SubItems.Add(Video.URL).ForeColor = Color.DarkBlue
@@ -226,8 +227,8 @@ Public Class frmMain
             ' visited.
             For I As Int32 = lstVideos.CheckedItems.Count - 1 To 0 Step -1
                 Dim Item As ListViewItem = lstVideos.CheckedItems(I)
-                ' Relies on row order matching VideoList order.
-                Dim Video As Video = Program.VideoList(Item.Index)
+                ' The row's own video: a run reorders VideoList, as workers take videos round-robin.
+                Dim Video As Video = Item.Tag
 
                 Video.Remove()
                 Item.Remove()

@@ -42,16 +42,22 @@ Public Class VideoListTests
     End Sub
 
     <Fact>
-    Public Sub RemoveDeletesTheCheckedVideosOrAllWhenNoneIsChecked()
-        SaveVideo("aaa", "one") : SaveVideo("bbb", "two") : SaveVideo("ccc", "three")
+    Public Sub RemoveAfterARunDeletesTheCheckedVideosOrAllWhenNoneIsChecked()
+        SaveSettings(1, 5)
+        For Each Id As String In Matches("pasta").Take(3)
+            SaveVideo(Id, "pasta")
+        Next
         Using Main As frmMain = ShowMain()
+            Main.tsbStart.PerformClick()
+            Assert.True(PumpUntil(Function() Main.tsslStatus.Text = "Finished."))
             Main.lstVideos.Items(1).Checked = True
-            Dim Removed As String = Program.VideoList(1).Filename
+            Dim Removed As String = Split(Main.lstVideos.Items(1).SubItems(1).Text, "?v=")(1)
             Assert.Equal("Remove (1)", Main.tsbRemove.Text)
             Main.tsbRemove.PerformClick()
             Assert.Equal(2, Main.lstVideos.Items.Count)
             Assert.DoesNotContain(Removed, Program.VideoList.Select(Function(v) v.Filename))
             Assert.False(File.Exists(Path.Combine(Program.VideoPath, Removed & ".xml")))
+            Assert.Equal(2, Directory.GetFiles(Program.VideoPath).Length)
             Main.tsbRemove.PerformClick()
             Assert.Empty(Program.VideoList)
             Assert.Equal(0, Main.lstVideos.Items.Count)
