@@ -26,7 +26,7 @@ Public Module StubServer
     ''' <summary>
     ''' Starts listening on a background thread and returns at once.
     ''' </summary>
-    Public Function Start(ByVal ListenPort As Integer, ByVal CatalogueFile As String, ByVal Version As String, ByVal File As String) As TcpListener
+    Public Sub Start(ByVal ListenPort As Integer, ByVal CatalogueFile As String, ByVal Version As String, ByVal File As String)
         Port = ListenPort : ReleaseVersion = Version : ReleaseFile = File
         Catalogue.Clear()
         For Each Line As String In IO.File.ReadAllLines(CatalogueFile)
@@ -47,8 +47,7 @@ Public Module StubServer
                                 End While
                             End Sub)
         T.IsBackground = True : T.Start()
-        Return Listener
-    End Function
+    End Sub
 
     Private Sub Answer(ByVal Client As TcpClient)
         Using Client
@@ -67,10 +66,8 @@ Public Module StubServer
             End If
             Dim Path As String = Target.Split("?"c)(0)
             Dim Query = HttpUtility.ParseQueryString(If(Target.Contains("?"), Target.Substring(Target.IndexOf("?") + 1), String.Empty))
-            Dim Status As String = "200 OK", Body As Byte() = Nothing
-            If Parts(0) <> "GET" Then
-                Status = "405 Method Not Allowed"
-            ElseIf Host = "www.youtube.com" AndAlso Path = "/results" Then
+            Dim Body As Byte() = Nothing
+            If Host = "www.youtube.com" AndAlso Path = "/results" Then
                 Body = Encoding.UTF8.GetBytes(ResultPage(Query("search_query"), CInt(If(Query("page"), "1"))))
             ElseIf Host = "appupdates.example" AndAlso Path = "/version.php" Then
                 Dim V As String = If(ReleaseVersion = String.Empty, "0.0.0", ReleaseVersion)
@@ -80,11 +77,9 @@ Public Module StubServer
             ElseIf ReleaseFile <> String.Empty AndAlso Path = "/" & IO.Path.GetFileName(ReleaseFile) Then
                 Body = IO.File.ReadAllBytes(ReleaseFile)
             End If
-            If Body Is Nothing Then
-                If Status = "200 OK" Then Status = "404 Not Found"
-                Body = Encoding.ASCII.GetBytes(Status)
-            End If
-            Dim Head As Byte() = Encoding.ASCII.GetBytes(String.Format("HTTP/1.1 {0}\r\nContent-Length: {1}\r\nConnection: close\r\n\r\n", Status, Body.Length).Replace("\r\n", vbCrLf))
+            Dim Status As String = If(Body Is Nothing, "404 Not Found", "200 OK")
+            If Body Is Nothing Then Body = Encoding.ASCII.GetBytes(Status)
+            Dim Head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 " & Status & vbCrLf & "Content-Length: " & Body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
             Stream.Write(Head, 0, Head.Length)
             Stream.Write(Body, 0, Body.Length)
         End Using

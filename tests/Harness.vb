@@ -15,9 +15,9 @@ Public Module Harness
         If Not Started Then
             File.WriteAllBytes(ReleaseFile, Enumerable.Range(0, 50000).Select(Function(i) CByte(i Mod 251)).ToArray())
             StubServer.Start(StubPort, "videos.txt", Program.Version, ReleaseFile)
-            WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & StubPort)
             Started = True
         End If
+        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & StubPort)
         If Directory.Exists(Program.VideoPath) Then Directory.Delete(Program.VideoPath, True)
         Directory.CreateDirectory(Program.VideoPath)
         If File.Exists(Program.ConfigPath) Then File.Delete(Program.ConfigPath)

@@ -9,15 +9,11 @@ Public Class HttpTests
     <Fact>
     Public Sub ARefusedConnectionSetsErrorWithoutThrowing()
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:1")
-        Try
-            Using Client As New Http With {.TimeOut = 5000}
-                Dim Response As Http.HttpResponse = Client.GetResponse(Http.Verb.GET, "http://appupdates.example/version.php", Nothing, Nothing)
-                Assert.IsAssignableFrom(Of WebException)(Response.Error)
-                Assert.Equal(String.Empty, Response.Html)
-            End Using
-        Finally
-            WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & StubPort)
-        End Try
+        Using Client As New Http With {.TimeOut = 5000}
+            Dim Response As Http.HttpResponse = Client.GetResponse(Http.Verb.GET, "http://appupdates.example/version.php", Nothing, Nothing)
+            Assert.IsAssignableFrom(Of WebException)(Response.Error)
+            Assert.Equal(String.Empty, Response.Html)
+        End Using
     End Sub
 
     <Fact>
@@ -41,7 +37,6 @@ Public Class HttpTests
                 Assert.Null(Client.GetResponse(Http.Verb.GET, "http://127.0.0.1:18766/a", Nothing, Nothing).Error)
                 Assert.Null(Client.GetResponse(Http.Verb.GET, "http://127.0.0.1:18766/b", Nothing, Nothing).Error)
             Finally
-                WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & StubPort)
                 Listener.Close()
             End Try
         End Using

@@ -51,7 +51,6 @@ Public Class RankTests
                 Main.tsbStop.PerformClick()
             End Using
         Finally
-            Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & StubPort)
             Silent.Stop()
         End Try
     End Sub
