@@ -118,7 +118,7 @@ Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' The row's Tag holds its video for tsbRemove_Click; IncomingRank finds the row by Video.Index.
+    ''' The row's Tag holds its video, for tsbRemove_Click and IncomingRank.
     ''' The total shown comes from Program.VideoList,
     ''' not from the rows.
     ''' </summary>
@@ -182,8 +182,10 @@ Public Class frmMain
         If (Me.InvokeRequired) Then
             Me.Invoke(New _IncomingRank(AddressOf IncomingRank), Sender, Text)
         Else
-            ' Column 4 is "Rank Position". Video.Index must equal the video's row in lstVideos.
-            lstVideos.Items(Sender.Video.Index).SubItems(4).Text = CStr(Text)
+            ' Column 4 is "Rank Position", on the row whose Tag holds the worker's video.
+            For Each Row As ListViewItem In lstVideos.Items
+                If (Row.Tag Is Sender.Video) Then Row.SubItems(4).Text = CStr(Text)
+            Next
         End If
     End Sub
 
@@ -217,11 +219,11 @@ Public Class frmMain
             Exit Sub
         End If
 
-        ' With nothing checked, the button acts as "Remove All" and empties both the view and
-        ' VideoList.
+        ' With nothing checked, the button acts as "Remove All" and empties the view, VideoList
+        ' and Videos/.
         If (lstVideos.CheckedItems.Count = 0) Then
             lstVideos.Items.Clear()
-            Program.VideoList.Clear()
+            For Each Video As Video In Program.VideoList.ToArray() : Video.Remove() : Next
         Else
             ' Goes backwards so removing an item does not shift the checked items still to be
             ' visited.
@@ -234,6 +236,8 @@ Public Class frmMain
                 Item.Remove()
             Next
         End If
+
+        tsslVideos.Text = CStr(Program.VideoList.Count)
 
         'Reset text.
         tsbRemove.Text = "Remove"

@@ -58,9 +58,30 @@ Public Class VideoListTests
             Assert.DoesNotContain(Removed, Program.VideoList.Select(Function(v) v.Filename))
             Assert.False(File.Exists(Path.Combine(Program.VideoPath, Removed & ".xml")))
             Assert.Equal(2, Directory.GetFiles(Program.VideoPath).Length)
+            Assert.Equal("2", Main.tsslVideos.Text)
             Main.tsbRemove.PerformClick()
             Assert.Empty(Program.VideoList)
             Assert.Equal(0, Main.lstVideos.Items.Count)
+            Assert.Empty(Directory.GetFiles(Program.VideoPath, "*.xml"))
+            Assert.Equal("0", Main.tsslVideos.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartAfterARemoveRanksEachRowLeft()
+        SaveSettings(2, 5)
+        Dim Found As List(Of String) = Matches("guitar")
+        For Each Id As String In {Found(0), Found(4), Found(26), Found(7)}
+            SaveVideo(Id, "guitar")
+        Next
+        Using Main As frmMain = ShowMain()
+            Main.lstVideos.Items(0).Checked = True
+            Main.tsbRemove.PerformClick()
+            Main.tsbStart.PerformClick()
+            Assert.True(PumpUntil(Function() Main.tsslStatus.Text = "Finished." AndAlso Program.ThreadList.All(Function(t) Not t.Active)))
+            For Each Row As ListViewItem In Main.lstVideos.Items
+                Assert.Equal(CStr(Found.IndexOf(Split(Row.SubItems(1).Text, "?v=")(1)) + 1), Row.SubItems(4).Text)
+            Next
         End Using
     End Sub
 
