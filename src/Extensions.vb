@@ -100,8 +100,11 @@ Friend Module Extensions
         ' Static keeps one Random across all calls, so quick successive calls don't reseed from
         ' the same clock tick and repeat values. Max is exclusive, as in Random.Next: GetRandom(0,
         ' 10) returns 0 through 9.
+        ' Random is not thread-safe, so calls take turns on it.
         Static Generator As New Random
-        Return Generator.Next(Min, Max)
+        SyncLock Generator
+            Return Generator.Next(Min, Max)
+        End SyncLock
     End Function
 
     ''' <summary>
@@ -193,7 +196,7 @@ Friend Module Extensions
     Public Sub RemoveInvalid(ByVal Source As List(Of String), ByVal Search As String)
         Try
             SyncLock Source
-                Dim Removed As Integer = Source.RemoveAll(Function(x) x.Contains(Search))
+                Dim Removed As Integer = Source.RemoveAll(Function(x) Not x.Contains(Search))
             End SyncLock
         Catch ex As Exception
             Debug.Print(ex.Message)
@@ -220,7 +223,7 @@ Friend Module Extensions
                     Result = String.Empty
                 End If
                 If Not Source.Count = 0 Then
-                    Rnd = IIf(Random, GetRandom(0, Source.Count - 1), 0)
+                    Rnd = IIf(Random, GetRandom(0, Source.Count), 0)
                     Result = Source.Item(Rnd)
                     Source.RemoveAt(Rnd)
                     ' With AddBack the item moves to the end, giving round-robin order: {a, b, c}
@@ -385,11 +388,11 @@ Friend Module Extensions
                 If Item.Domain.ToLower.Trim.Equals(URI.Host.ToLower.Trim) Then
                     ' A cookie with an empty value is sent as its bare name, without '='.
                     FullString &= Item.Name & (If(String.IsNullOrEmpty(Item.Value), String.Empty, "=" & Item.Value)).ToString & "; "
-                ElseIf (Item.Domain.StartsWith(".") AndAlso URI.Host.Contains(Item.Domain)) Then
+                ElseIf (Item.Domain.StartsWith(".") AndAlso URI.Host.EndsWith(Item.Domain)) Then
                     FullString &= Item.Name & (If(String.IsNullOrEmpty(Item.Value), "", "=" & Item.Value)).ToString & "; "
-                ElseIf (Item.Domain.StartsWith(".") AndAlso (CountOccurances(URI.Host, ".").Equals(1))) Then
+                ElseIf (Item.Domain.StartsWith(".") AndAlso (CountOccurances(URI.Host, ".").Equals(1)) AndAlso Item.Domain.Equals("." & URI.Host)) Then
                     FullString &= Item.Name & IIf(String.IsNullOrEmpty(Item.Value), "", "=" & Item.Value).ToString & "; "
-                ElseIf Item.Domain.Contains(URI.Host) Then
+                ElseIf Item.Domain.TrimStart(CChar(".")).Equals(URI.Host) Then
                     FullString &= Item.Name & IIf(String.IsNullOrEmpty(Item.Value), "", "=" & Item.Value).ToString & "; "
                 End If
             Next
@@ -459,7 +462,7 @@ Friend Module Extensions
     ''' <param name="Value">The value to convert</param>
     ''' <returns>An integer representing the timestamp</returns>
     Public Function TimeStampFromDate(ByVal Value As DateTime) As Long
-        Return Convert.ToInt64(Value.Subtract(Convert.ToDateTime("1.1.1970 00:00:00")).TotalMilliseconds)
+        Return Convert.ToInt64(Value.Subtract(New DateTime(1970, 1, 1, 0, 0, 0, 0)).TotalSeconds)
     End Function
 
     ''' <summary>
@@ -500,7 +503,7 @@ Friend Module Extensions
     ''' </summary>
     ''' <param name="Value">The date to check</param>
     Public Function IsBaseDate(ByVal Value As DateTime) As Boolean
-        Return Value.ToString.Equals("1/1/0001 12:00:00 AM")
+        Return Value.ToString(New Globalization.CultureInfo("en-US")).Equals("1/1/0001 12:00:00 AM")
     End Function
 
     ''' <summary>
@@ -681,16 +684,17 @@ Friend Module Extensions
     ''' <param name="outputFile">The file path</param>
     ''' <param name="Append">If True, appends to the file instead of overwriting it</param>
     Public Sub WriteFile(Text As String, outputFile As String, Append As Boolean)
-        Dim success As Boolean = False
-        ' Returns only after a successful write; every exception is swallowed and the write
-        ' retried immediately, with no delay or limit.
+        Dim success As Boolean = False, attempts As Integer = 0
+        ' Returns only after a successful write; a failed write is retried up to nine times, 100 ms
+        ' apart, and the tenth failure is thrown to the caller.
         While Not success
             Try
                 Using writer As New StreamWriter(outputFile, Append)
                     writer.WriteLine(Text)
                 End Using
                 success = True
-            Catch
+            Catch When attempts < 9
+                attempts += 1 : Threading.Thread.Sleep(100)
             End Try
         End While
     End Sub
@@ -869,7 +873,7 @@ Friend Module Extensions
                 ' result starts just after the quote. It reads the first value attribute after the
                 ' id, even one in a later element: for <input id="tok" value="xyz"> it returns
                 ' "xyz". Any exception returns an empty string.
-                ReturnValue = Between(Source.Substring(Source.IndexOf("id=" & Highlighter & Element & Highlighter) + 5), "value=" & Highlighter, Highlighter, 7)
+                If Source.Contains("id=" & Highlighter & Element & Highlighter) Then ReturnValue = Between(Source.Substring(Source.IndexOf("id=" & Highlighter & Element & Highlighter) + 5), "value=" & Highlighter, Highlighter, 7)
             Catch
             End Try
         End If
@@ -888,7 +892,7 @@ Friend Module Extensions
         If Not String.IsNullOrEmpty(Source) Then
             Try
                 ' Same scheme as IdText, keyed on name="...".
-                ReturnValue = Between(Source.Substring(Source.IndexOf("name=" & Highlighter & Element & Highlighter) + 5), "value=" & Highlighter, Highlighter, 7)
+                If Source.Contains("name=" & Highlighter & Element & Highlighter) Then ReturnValue = Between(Source.Substring(Source.IndexOf("name=" & Highlighter & Element & Highlighter) + 5), "value=" & Highlighter, Highlighter, 7)
             Catch
             End Try
         End If
@@ -907,7 +911,7 @@ Friend Module Extensions
         If Not String.IsNullOrEmpty(Source) Then
             Try
                 ' Same scheme as IdText, keyed on class="...".
-                ReturnValue = Between(Source.Substring(Source.IndexOf("class=" & Highlighter & [Class] & Highlighter) + 7), "value=" & Highlighter, Highlighter, 7)
+                If Source.Contains("class=" & Highlighter & [Class] & Highlighter) Then ReturnValue = Between(Source.Substring(Source.IndexOf("class=" & Highlighter & [Class] & Highlighter) + 7), "value=" & Highlighter, Highlighter, 7)
             Catch
             End Try
         End If

@@ -51,8 +51,8 @@ Public Class FileDownload
                 Me.DeleteOriginalFile()
 
                 Using f As New IO.FileStream(String.Format("{0}\{1}", OutputPath, OutputFilename), IO.FileMode.Create)
-                    Dim size As Integer = w.ContentLength, length As Integer = 4096, b2(length) As Byte,
-                        totalSize As Integer,
+                    Dim size As Long = w.ContentLength, length As Integer = 4096, b2(length) As Byte,
+                        totalSize As Long,
                         bCancelled As Boolean, bAborted As Boolean = False
                     RaiseEvent Status(Me, StatusID.DOWNLOADING)
                     intSize = s.Read(b2, 0, length)
@@ -65,13 +65,13 @@ Public Class FileDownload
                         totalSize += intSize
                         intSize = s.Read(b2, 0, length)
                         ' The percentage is the byte count over ContentLength, e.g. 1000 of 3000
-                        ' bytes gives 33.
-                        RaiseEvent ProgressChanged(Me, totalSize / size * 100)
+                        ' bytes gives 33; with no ContentLength (-1) no progress is reported.
+                        If size > 0 Then RaiseEvent ProgressChanged(Me, totalSize / size * 100)
                     End While
 Finish:
                     f.Close() : w.Close()
-                    ' COMPLETED is raised only when the bytes read reach ContentLength.
-                    If totalSize >= size Then RaiseEvent Status(Me, StatusID.COMPLETED)
+                    ' COMPLETED is raised only when the bytes read reach ContentLength, and never after a cancel.
+                    If totalSize >= size AndAlso Not bAborted Then RaiseEvent Status(Me, StatusID.COMPLETED)
                     ' The file is deleted only after it has been closed.
                     If bAborted Then Me.DeleteOriginalFile()
                 End Using
@@ -79,10 +79,12 @@ Finish:
             End Using
 
         Catch ex As System.Net.WebException
-            ' No FAILED status is raised here or for other errors, which only go to debug output.
+            ' FAILED is raised here and for other errors, which also go to debug output.
             System.Windows.Forms.MessageBox.Show(ex.Message, "Server Error", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
+            RaiseEvent Status(Me, StatusID.FAILED)
         Catch ex As System.Exception
             Debug.Print(ex.Message)
+            RaiseEvent Status(Me, StatusID.FAILED)
         End Try
     End Sub
 

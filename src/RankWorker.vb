@@ -49,6 +49,8 @@ Public Class RankWorker
                 Me.VideoRank.Active = False : RaiseEvent IncomingStatus(Me, "Inactive.") : Exit While
             End If
             If IsNothing(Me.Video) Then : NextVideo() : End If
+            ' The list ran out (emptied while this worker ran): there is nothing left to search.
+            If IsNothing(Me.Video) Then : RaiseEvent IncomingProgramStatus(Me, ProgramSTATUS.FINISHED) : Exit While : End If
             Search(Me.Video)
         End While
         RaiseEvent IncomingStatus(Me, "Inactive.")
@@ -59,9 +61,9 @@ Public Class RankWorker
         Me.VideoRank = New VideoRank
         With Me.VideoRank
             .Keyword = Video.Keyword
-            ' The URL must contain "?v="; the ID is the text after the first one, e.g.
-            ' "watch?v=abc" gives "abc".
-            .VideoID = Split(Video.URL, "?v=")(1)
+            ' The ID is the query's v parameter, wherever it stands, e.g. "watch?list=x&v=abc&t=5"
+            ' gives "abc".
+            .VideoID = System.Web.HttpUtility.ParseQueryString(Mid(Video.URL, InStr(Video.URL, "?") + 1))("v")
         End With
         ' A new handler is added for each search.
         AddHandler Me.VideoRank.Status, AddressOf HandleStatus

@@ -36,6 +36,7 @@ Public Class Video
                 xs.Serialize(wr, Me) : wr.Close()
             End Using : xs = Nothing
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Save Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class

@@ -92,6 +92,9 @@ Public Class VideoRank
 
         Catch ex As Exception
             r.Message = ex.Message
+        Finally
+            ' Also after a connection error or a page that can't be read.
+            Active = False
         End Try
 
         Return r

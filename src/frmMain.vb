@@ -87,7 +87,7 @@ Public Class frmMain
         For Each Path As String In IO.Directory.GetFiles(Program.VideoPath)
             If (Path.EndsWith(".xml")) Then
                 Dim T As Video = DeserializeVideo(Path)
-                AddVideoToList(T)
+                If Not IsNothing(T) Then AddVideoToList(T)
             End If
         Next
     End Sub
@@ -270,13 +270,13 @@ Public Class frmMain
 
         If File.Exists(Program.ConfigPath) Then
             Deserialize()
-            GetSettings()
+            If Not IsNothing(Me.Settings) Then GetSettings()
         End If
 
         DeserializeVideos()
 
         ' Runs after GetSettings, so the menu captions keep their designer defaults when no config
-        ' file was loaded.
+        ' file was loaded or it could not be read.
         If (IsNothing(Me.Settings)) Then Me.Settings = New Settings
     End Sub
 
@@ -470,7 +470,7 @@ Public Class frmMain
 
     Private Sub lstVideos_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lstVideos.ItemChecked
         Dim Item As ListViewItem = e.Item
-        If (Item.Checked = True) Then
+        If (lstVideos.CheckedItems.Count > 0) Then
             tsbRemove.Text = String.Format("Remove ({0})", CStr(lstVideos.CheckedItems.Count))
         Else
             tsbRemove.Text = "Remove All"

@@ -51,12 +51,16 @@ Public Class frmUpdate
                 ' Check if we didn't get a response from the server.
                 If Not IsNothing(httpResponse.Error) Then
                     MessageBox.Show("Unable connect to the update server.", "Update Check Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Invoke(Sub() FormCommand(frmMain, "open"))
+                    FormCommand(Me, "close")
                     Exit Sub
                 End If
 
                 ' Make sure the current update version formats in the v*.*.*::*.*.* format
                 If Not httpResponse.Html.Contains("v.") Then
                     MessageBox.Show("Unable to check for a valid update.", "Update Not Found", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Invoke(Sub() FormCommand(frmMain, "open"))
+                    FormCommand(Me, "close")
                     Exit Sub
                 End If
 
@@ -71,8 +75,8 @@ Public Class frmUpdate
                 Dim Minor_New As Integer = Split(Version, ".")(2)
                 Dim Build_New As Integer = Split(Version, ".")(3)
 
-                ' Are we under the latest major, minor or build revision? Start the new update process.
-                If Major_New > Major_Cur Or Minor_New > Minor_Cur Or Build_New > Build_Cur Then
+                ' Are we under the latest version, compared major first, then minor, then build? Start the new update process.
+                If New System.Version(Major_New, Minor_New, Build_New) > New System.Version(Major_Cur, Minor_Cur, Build_Cur) Then
                     ' Make a new request to the server and retrieve the newest download file.
                     httpResponse = httpClient.GetResponse(Http.Verb.GET, "http://appupdates.example/download.txt", Nothing, Nothing)
 
@@ -80,12 +84,14 @@ Public Class frmUpdate
                     If Not IsNothing(httpResponse.Error) Then
                         MessageBox.Show("Unable to connect to the update server. ", "Connection Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Application.Exit()
+                        Exit Sub
                     End If
 
                     ' Check to make sure the returned response is a .exe meaning it has to be a valid update filename.
                     If Not httpResponse.Html.Contains(".exe") Then
                         MessageBox.Show("Unable to find updated file.", "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Application.Exit()
+                        Exit Sub
                     End If
 
                     ' Set our text to keep the user updated of what is going on.

@@ -10,11 +10,14 @@ Public Module Harness
     Public ReadOnly StubPort As Integer = 18765
     Public ReadOnly ReleaseFile As String = Path.Combine(Path.GetTempPath(), "rank-update.exe")
     Private Started As Boolean
+    Public ReadOnly Captions As New List(Of String)
 
     Public Sub Reset()
         If Not Started Then
             File.WriteAllBytes(ReleaseFile, Enumerable.Range(0, 50000).Select(Function(i) CByte(i Mod 251)).ToArray())
             StubServer.Start(StubPort, "videos.txt", Program.Version, ReleaseFile)
+            Dim Closer As New Threading.Thread(AddressOf CloseMessageBoxes) With {.IsBackground = True}
+            Closer.Start()
             Started = True
         End If
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & StubPort)
@@ -23,14 +26,33 @@ Public Module Harness
         If File.Exists(Program.ConfigPath) Then File.Delete(Program.ConfigPath)
         Program.VideoList = New List(Of Video) : Program.ThreadList.Clear()
         Program.VideoIndex = -1 : Program.Active = False
+        SyncLock Captions : Captions.Clear() : End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Closes each message box the program shows, on any thread, as a user's OK would, and keeps its
+    ''' caption in Captions.
+    ''' </summary>
+    Private Sub CloseMessageBoxes()
+        Dim Seen As New HashSet(Of Form)
+        While True
+            Try
+                For Each Box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible AndAlso Seen.Add(f)).ToArray()
+                    SyncLock Captions : Captions.Add(Box.Text) : End SyncLock
+                    Box.BeginInvoke(Sub() Box.Close())
+                Next
+            Catch ex As InvalidOperationException ' the list changed while it was read
+            End Try
+            Threading.Thread.Sleep(50)
+        End While
     End Sub
 
     Public Sub SaveSettings(ByVal Threads As Integer, ByVal Timeout As Integer)
         File.WriteAllText(Program.ConfigPath, String.Format("<Settings><ThreadCount>{0}</ThreadCount><ConnectionTimeout>{1}</ConnectionTimeout></Settings>", Threads, Timeout))
     End Sub
 
-    Public Sub SaveVideo(ByVal Id As String, ByVal Keyword As String)
-        Dim V As New Video With {.URL = "https://www.youtube.com/watch?v=" & Id, .Keyword = Keyword, .MaxPages = 3, .Filename = Id}
+    Public Sub SaveVideo(ByVal Id As String, ByVal Keyword As String, Optional ByVal Query As String = "")
+        Dim V As New Video With {.URL = "https://www.youtube.com/watch?v=" & Id & Query, .Keyword = Keyword, .MaxPages = 3, .Filename = Id}
         V.Serialize()
     End Sub
 

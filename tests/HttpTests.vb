@@ -42,4 +42,13 @@ Public Class HttpTests
         End Using
         Assert.Equal({"(none)", "session=abc"}, Received)
     End Sub
+
+    <Fact>
+    Public Sub ADomainCookieIsSentToItsDomainAndSubdomainsOnly()
+        Dim Cookies As New List(Of Cookie) From {New Cookie("session", "abc", "/", ".example.com")}
+        Assert.Equal("session=abc", GetCookieString(Cookies, "http://example.com/"))
+        Assert.Equal("session=abc", GetCookieString(Cookies, "http://www.example.com/"))
+        Assert.Equal(String.Empty, GetCookieString(Cookies, "http://other.net/"))
+        Assert.Equal(String.Empty, GetCookieString(Cookies, "http://ample.com/"))
+    End Sub
 End Class

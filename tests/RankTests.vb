@@ -10,7 +10,7 @@ Public Class RankTests
     <Fact>
     Public Sub StartRanksEachVideoStoresTheRankAndFinishes()
         Dim Found As List(Of String) = Matches("guitar")
-        SaveVideo(Found(4), "guitar") : SaveVideo(Found(26), "guitar")
+        SaveVideo(Found(4), "guitar") : SaveVideo(Found(26), "guitar", "&feature=share")
         Using Main As frmMain = ShowMain()
             Main.tsbStart.PerformClick()
             Assert.Equal(2, Main.lstActivity.Items.Count)
@@ -22,6 +22,17 @@ Public Class RankTests
             Next
             Assert.Equal("Start", Main.tsbStart.Text)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub AWorkerWhoseListRunsOutFinishes()
+        Dim Statuses As New List(Of RankWorker.ProgramSTATUS)
+        Using Worker As New RankWorker(0)
+            AddHandler Worker.IncomingProgramStatus, Sub(s, st) Statuses.Add(st)
+            Worker.Begin()
+            Assert.False(Worker.Active)
+        End Using
+        Assert.Equal(RankWorker.ProgramSTATUS.FINISHED, Statuses.Last())
     End Sub
 
     <Fact>

@@ -39,4 +39,53 @@ Public Class UpdateTests
         Assert.DoesNotContain(FileDownload.StatusID.COMPLETED, Statuses)
         Assert.False(File.Exists(Path.Combine(Folder, "update.exe")))
     End Sub
+
+    <Fact>
+    Public Sub AFolderThatCanNotBeWrittenReportsFailed()
+        Dim Statuses As New List(Of FileDownload.StatusID)
+        Using Download As FileDownload = NewDownload()
+            Download.OutputPath = Path.Combine(Folder, "missing")
+            AddHandler Download.Status, Sub(s, id) Statuses.Add(id)
+            Download.Download()
+        End Using
+        Assert.Equal(New FileDownload.StatusID() {FileDownload.StatusID.FAILED}, Statuses.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ADownloadOfUnknownLengthKeepsItsProgressWithinBoundsAndCompletes()
+        Dim Listener As New Net.HttpListener
+        Listener.Prefixes.Add("http://127.0.0.1:18768/")
+        Listener.Start()
+        Dim Server As New Threading.Thread(Sub()
+                                               Dim Context As Net.HttpListenerContext = Listener.GetContext()
+                                               Context.Response.SendChunked = True
+                                               Context.Response.OutputStream.Write(File.ReadAllBytes(ReleaseFile), 0, CInt(New FileInfo(ReleaseFile).Length))
+                                               Context.Response.Close()
+                                           End Sub)
+        Server.Start()
+        Dim Statuses As New List(Of FileDownload.StatusID), Progress As New List(Of Integer)
+        Try
+            Using Download As FileDownload = NewDownload()
+                Download.URL = "http://127.0.0.1:18768/update.exe"
+                AddHandler Download.Status, Sub(s, id) Statuses.Add(id)
+                AddHandler Download.ProgressChanged, Sub(s, v) Progress.Add(v)
+                Download.Download()
+            End Using
+        Finally
+            Listener.Close()
+        End Try
+        Assert.All(Progress, Sub(v) Assert.InRange(v, 0, 100))
+        Assert.Equal(FileDownload.StatusID.COMPLETED, Statuses.Last())
+        Assert.Equal(File.ReadAllBytes(ReleaseFile), File.ReadAllBytes(Path.Combine(Folder, "update.exe")))
+    End Sub
+
+    <Fact>
+    Public Sub AnUnreachableUpdateServerIsReportedAndTheMainWindowStillOpens()
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+        Dim Update As New frmUpdate
+        Update.Show()
+        Assert.True(PumpUntil(Function() Update.IsDisposed AndAlso Application.OpenForms.OfType(Of frmMain).Any()))
+        Application.OpenForms.OfType(Of frmMain).Single().Close()
+        Assert.Equal({"Update Check Failed"}, Captions)
+    End Sub
 End Class

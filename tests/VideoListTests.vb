@@ -9,6 +9,8 @@ Public Class VideoListTests
     <Fact>
     Public Sub TheUpdateFormOpensTheMainWindowWhichListsTheSavedVideos()
         SaveVideo("abc", "guitar") : SaveVideo("def", "pasta")
+        File.WriteAllText(Path.Combine(Program.VideoPath, "bad.xml"), "<Video><URL>")
+        File.WriteAllText(Program.ConfigPath, "<Settings><ThreadCount>2")
         Dim Update As New frmUpdate
         Update.Show()
         Assert.True(PumpUntil(Function() Update.IsDisposed AndAlso Application.OpenForms.OfType(Of frmMain).Any()))
@@ -20,6 +22,7 @@ Public Class VideoListTests
             Dim Row As ListViewItem = Main.lstVideos.Items.Cast(Of ListViewItem).First(Function(r) r.SubItems(1).Text.EndsWith("abc"))
             Assert.Equal({"guitar", "3", "0"}, {Row.SubItems(2).Text, Row.SubItems(3).Text, Row.SubItems(4).Text})
             Assert.Equal("2", Main.tsslVideos.Text)
+            Assert.Equal("Set connection timeout (30)...", Main.SetConnectionTimeout30ToolStripMenuItem.Text)
         End Using
     End Sub
 
@@ -38,6 +41,12 @@ Public Class VideoListTests
         End Using
         Using Again As frmMain = ShowMain()
             Assert.Equal(4, Program.VideoList.Single().MaxPages)
+            Directory.Delete(Program.VideoPath, True)
+            Dim Add As New frmAddVideo With {.FormSender = Again}
+            Add.Show()
+            Add.txtURL.Text = "https://www.youtube.com/watch?v=uvw" : Add.txtKeyword.Text = "guitar" : Add.txtMaxPages.Text = "2"
+            Add.btnOK.PerformClick()
+            Assert.Equal({"Save Failed"}, Captions)
         End Using
     End Sub
 
