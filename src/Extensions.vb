@@ -16,7 +16,7 @@ Imports System.Text.RegularExpressions
 ''' </summary>
 Friend Module Extensions
 
-    Public Function GetMemory() As Integer
+    Public Function GetMemory() As Long
         Return Process.GetCurrentProcess().WorkingSet64
     End Function
 
@@ -487,7 +487,7 @@ Friend Module Extensions
     Public Function TrimDay(ByVal Value As String) As String
         ' Longer names come before their prefixes, so "Monday" is removed whole instead of leaving
         ' "day".
-        Dim Days() As String = {"Monday", "Mon", "Tuesday", "Tue", "Tues", "Wednesday", "Wed", "Thursday", "Thurs", "Thur", "Thu", "Friday", "Fri", "Saturday", "Sat", "Sunday", "Sun"}
+        Dim Days() As String = {"Monday", "Mon", "Tuesday", "Tues", "Tue", "Wednesday", "Wed", "Thursday", "Thurs", "Thur", "Thu", "Friday", "Fri", "Saturday", "Sat", "Sunday", "Sun"}
         For Each d As String In Days
             If Value.ToLower.Contains(d.ToLower) Then
                 ' The whole text is lowercased once any day name is found: "Monday 5PM" returns
@@ -598,7 +598,7 @@ Friend Module Extensions
         CTypes.Add(".mp3", "audio/mpeg")
         CTypes.Add(".wma", "audio/x-ms-wma")
         CTypes.Add(".wav", "audio/x-wav")
-        CTypes.Add(".wmv", "audio/x-ms-wmv")
+        CTypes.Add(".wmv", "video/x-ms-wmv")
         CTypes.Add(".swf", "application/x-shockwave-flash")
         CTypes.Add(".avi", "video/avi")
         CTypes.Add(".mp4", "video/mp4")
@@ -632,9 +632,9 @@ Friend Module Extensions
                     Return mySize & " bytes"
                 Case 1024 To 1048575
                     Return Format((mySize / 1024), "###0.00") & " kb"
-                Case 1048576 To 1043741824
+                Case 1048576 To 1073741823
                     Return Format((mySize / 1048576), "###0.00") & " mb"
-                Case Is > 1043741824
+                Case Is > 1073741823
                     Return Format((mySize / 1073741824), "###0.00") & " gb"
                 ' Negative sizes fall here and report "0 bytes".
                 Case Else
@@ -942,9 +942,9 @@ Friend Module Extensions
         Dim month As String = String.Empty
         Dim year As String = String.Empty
         Randomize()
-        day = New Random().Next(1, 30)
-        month = New Random().Next(1, 12)
-        year = New Random().Next(1980, 2000)
+        day = GetRandom(1, 30)
+        month = GetRandom(1, 13)
+        year = GetRandom(1980, 2000)
         If IsNumeric(day) Then
             ' Day and month are padded to two digits (7 becomes "07") for a day-month-year string.
             If day.Length = 1 Then
@@ -967,10 +967,10 @@ Friend Module Extensions
     Public Function RandomString(ByVal length As Integer) As String
         Dim Builder As New StringBuilder
         Dim Letters() As String = {"a", "b", "c", "d", "e", "f", "g", "h", "i", "j", "k", "l", "m", "n", "o", "p", "q", "r", "s", "t", "u", "v", "w", "x", "y", _
-                                 "z", "A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "M", "N", "O", "P", "Q", "R", "S", "T", "U", "V", "W", "X", "Y", "X"}
+                                 "z", "A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "M", "N", "O", "P", "Q", "R", "S", "T", "U", "V", "W", "X", "Y", "Z"}
         Dim LOU As Integer = UBound(Letters)
         For i As Integer = 1 To length
-            Builder.Append(Letters(GetRandom(0, LOU)))
+            Builder.Append(Letters(GetRandom(0, LOU + 1)))
         Next
         Return Builder.ToString
     End Function

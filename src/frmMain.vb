@@ -540,6 +540,7 @@ Public Class frmMain
                 End With
             End Using
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Export Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

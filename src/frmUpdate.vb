@@ -107,7 +107,10 @@ Public Class frmUpdate
                 End If
             End Using
         Catch ex As Exception
-            ' Do nothing
+            ' A version text that can't be read: say so and go on to the main form.
+            MessageBox.Show("Unable to check for a valid update.", "Update Not Found", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Invoke(Sub() FormCommand(frmMain, "open"))
+            FormCommand(Me, "close")
         End Try
     End Sub
 
@@ -186,7 +189,8 @@ Public Class frmUpdate
             Application.Exit()
             Environment.Exit(0)
             End
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Update Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
