@@ -23,6 +23,7 @@ Public Class RankWorker
     Public Delegate Sub IncomingProgramStatusEventHandler(ByVal Sender As RankWorker, ByVal Status As ProgramSTATUS)
     Public Event IncomingProgramStatus As IncomingProgramStatusEventHandler
     Private VideoRank As VideoRank = Nothing
+    Private Taken As Integer = -1 ' the count Program.VideoIndex reached when this worker took its video
     Public Sub New(ByVal threadIndex As Integer)
         _Index = threadIndex
     End Sub
@@ -32,8 +33,9 @@ Public Class RankWorker
             Me.Video = Program.VideoList.GetItem(True)
         End SyncLock
         If IsNothing(Me.Video) Then : Exit Sub : End If
-        ' Several workers increment this, and Begin stops once it reaches the list count.
-        Threading.Interlocked.Increment(Program.VideoIndex)
+        ' Several workers increment this, and Begin stops once the worker's own take reaches the list
+        ' count: the video it took then is one already searched.
+        Taken = Threading.Interlocked.Increment(Program.VideoIndex)
         RaiseEvent IncomingURL(Me, Me.Video.URL)
     End Sub
 
@@ -41,7 +43,7 @@ Public Class RankWorker
         Me.Active = True : Me.Paused = False
         RaiseEvent IncomingProgramStatus(Me, ProgramSTATUS.ACTIVE)
         While Me.Active
-            If Program.VideoIndex >= Program.VideoList.Count Then : RaiseEvent IncomingProgramStatus(Me, ProgramSTATUS.FINISHED) : Exit While
+            If Taken >= Program.VideoList.Count Then : RaiseEvent IncomingProgramStatus(Me, ProgramSTATUS.FINISHED) : Exit While
             ElseIf Me.Paused Then : RaiseEvent IncomingStatus(Me, "Paused.")
                 ' Polls every 500 ms; once resumed, the loop goes on to search.
                 While Me.Paused : Threading.Thread.Sleep(500) : End While

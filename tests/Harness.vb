@@ -41,7 +41,7 @@ Public Module Harness
                     SyncLock Captions : Captions.Add(Box.Text) : End SyncLock
                     Box.BeginInvoke(Sub() Box.Close())
                 Next
-            Catch ex As InvalidOperationException ' the list changed while it was read
+            Catch ex As Exception ' the list changed while it was read
             End Try
             Threading.Thread.Sleep(50)
         End While
@@ -74,6 +74,14 @@ Public Module Harness
             Threading.Thread.Sleep(20)
         End While
         Return Condition()
+    End Function
+
+    ''' <summary>
+    ''' The run has finished and every worker has ended: each activity row shows "Inactive.", a
+    ''' worker's last status. A worker whose thread starts late still searches after "Finished.".
+    ''' </summary>
+    Public Function RunEnded(ByVal Main As frmMain) As Boolean
+        Return Main.tsslStatus.Text = "Finished." AndAlso Main.lstActivity.Items.Cast(Of ListViewItem).All(Function(r) r.SubItems(2).Text = "Inactive.")
     End Function
 
     Public Function ShowMain() As frmMain

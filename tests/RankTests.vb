@@ -14,7 +14,7 @@ Public Class RankTests
         Using Main As frmMain = ShowMain()
             Main.tsbStart.PerformClick()
             Assert.Equal(2, Main.lstActivity.Items.Count)
-            Assert.True(PumpUntil(Function() Main.tsslStatus.Text = "Finished." AndAlso Program.ThreadList.All(Function(t) Not t.Active)))
+            Assert.True(PumpUntil(Function() RunEnded(Main)))
             For Each V As Video In Program.VideoList
                 Dim Expected As Integer = Found.IndexOf(V.Filename) + 1
                 Assert.Equal(Expected, V.Rank)

@@ -87,7 +87,7 @@ Public Class VideoListTests
             Main.lstVideos.Items(0).Checked = True
             Main.tsbRemove.PerformClick()
             Main.tsbStart.PerformClick()
-            Assert.True(PumpUntil(Function() Main.tsslStatus.Text = "Finished." AndAlso Program.ThreadList.All(Function(t) Not t.Active)))
+            Assert.True(PumpUntil(Function() RunEnded(Main)))
             For Each Row As ListViewItem In Main.lstVideos.Items
                 Assert.Equal(CStr(Found.IndexOf(Split(Row.SubItems(1).Text, "?v=")(1)) + 1), Row.SubItems(4).Text)
             Next
