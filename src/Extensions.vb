@@ -968,9 +968,9 @@ Friend Module Extensions
         Dim Builder As New StringBuilder
         Dim Letters() As String = {"a", "b", "c", "d", "e", "f", "g", "h", "i", "j", "k", "l", "m", "n", "o", "p", "q", "r", "s", "t", "u", "v", "w", "x", "y", _
                                  "z", "A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "M", "N", "O", "P", "Q", "R", "S", "T", "U", "V", "W", "X", "Y", "Z"}
-        Dim LOU As Integer = UBound(Letters)
+        Dim LastIndex As Integer = UBound(Letters)
         For i As Integer = 1 To length
-            Builder.Append(Letters(GetRandom(0, LOU + 1)))
+            Builder.Append(Letters(GetRandom(0, LastIndex + 1)))
         Next
         Return Builder.ToString
     End Function

@@ -1,6 +1,6 @@
 Imports System.Xml
 Public Class Video
-    Public Readonly VideosPath As String = String.Format("{0}\{1}", Application.StartupPath, "Videos")
+    Public ReadOnly VideosPath As String = String.Format("{0}\{1}", Application.StartupPath, "Videos")
     Public ReadOnly Property Index As Integer
     Public Property URL As String
     Public Property Keyword As String

@@ -14,7 +14,7 @@ Public Class frmMain
     ''' </summary>
     Private Delegate Sub _IncomingURL(ByVal Sender As RankWorker, ByVal Text As String)
     Private Delegate Sub _IncomingStatus(ByVal Sender As RankWorker, ByVal Text As String)
-    Private Delegate Sub _IncomingRank(ByVal Sender As RankWorker, ByVal Text As Integer)
+    Private Delegate Sub _IncomingRank(ByVal Sender As RankWorker, ByVal Rank As Integer)
     Private Delegate Sub _IncomingProgramStatus(ByVal Sender As RankWorker, ByVal STATUS As RankWorker.ProgramSTATUS)
 
 
@@ -178,13 +178,13 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub IncomingRank(ByVal Sender As RankWorker, ByVal Text As Int32)
+    Private Sub IncomingRank(ByVal Sender As RankWorker, ByVal Rank As Int32)
         If (Me.InvokeRequired) Then
-            Me.Invoke(New _IncomingRank(AddressOf IncomingRank), Sender, Text)
+            Me.Invoke(New _IncomingRank(AddressOf IncomingRank), Sender, Rank)
         Else
             ' Column 4 is "Rank Position", on the row whose Tag holds the worker's video.
             For Each Row As ListViewItem In lstVideos.Items
-                If (Row.Tag Is Sender.Video) Then Row.SubItems(4).Text = CStr(Text)
+                If (Row.Tag Is Sender.Video) Then Row.SubItems(4).Text = CStr(Rank)
             Next
         End If
     End Sub

@@ -6,7 +6,7 @@ Public Class frmUpdate
     Private Delegate Sub _OnStatusChanged(ByVal sender As FileDownload, ByVal Status As FileDownload.StatusID)
     Private Delegate Sub _OnProgressChanged(ByVal sender As FileDownload, ByVal Progress As Integer)
     Private Delegate Sub _UpdateControl(ByVal C As Object, ByVal T As String)
-    Private Delegate Sub _CloseForm(ByVal Form As Form, ByVal Command As String)
+    Private Delegate Sub _FormCommand(ByVal Form As Form, ByVal Command As String)
 
     Private Sub frmUpdate_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Me.Icon = frmMain.Icon
@@ -22,7 +22,7 @@ Public Class frmUpdate
 
     Private Sub FormCommand(Form As Form, Command As String)
         If InvokeRequired Then
-            Invoke(New _CloseForm(AddressOf FormCommand), Form, Command)
+            Invoke(New _FormCommand(AddressOf FormCommand), Form, Command)
             Return
         End If
 
@@ -134,7 +134,7 @@ Public Class frmUpdate
         End If
 
         Select Case Status
-            Case FileDownload.StatusID.Completed
+            Case FileDownload.StatusID.COMPLETED
                 ' Remove the event handler so if our app fails to update we can try again later on.
                 RemoveHandler sender.Status, AddressOf OnStatusChanged
 
