@@ -196,7 +196,7 @@ Friend Module Extensions
     Public Sub RemoveInvalid(ByVal Source As List(Of String), ByVal Search As String)
         Try
             SyncLock Source
-                Dim Removed As Integer = Source.RemoveAll(Function(x) Not x.Contains(Search))
+                Source.RemoveAll(Function(x) Not x.Contains(Search))
             End SyncLock
         Catch ex As Exception
             Debug.Print(ex.Message)
@@ -387,9 +387,9 @@ Friend Module Extensions
             For Each Item As Cookie In Source
                 If Item.Domain.ToLower.Trim.Equals(URI.Host.ToLower.Trim) Then
                     ' A cookie with an empty value is sent as its bare name, without '='.
-                    FullString &= Item.Name & (If(String.IsNullOrEmpty(Item.Value), String.Empty, "=" & Item.Value)).ToString & "; "
+                    FullString &= Item.Name & If(String.IsNullOrEmpty(Item.Value), String.Empty, "=" & Item.Value) & "; "
                 ElseIf (Item.Domain.StartsWith(".") AndAlso URI.Host.EndsWith(Item.Domain)) Then
-                    FullString &= Item.Name & (If(String.IsNullOrEmpty(Item.Value), "", "=" & Item.Value)).ToString & "; "
+                    FullString &= Item.Name & If(String.IsNullOrEmpty(Item.Value), "", "=" & Item.Value) & "; "
                 ElseIf (Item.Domain.StartsWith(".") AndAlso (CountOccurances(URI.Host, ".").Equals(1)) AndAlso Item.Domain.Equals("." & URI.Host)) Then
                     FullString &= Item.Name & IIf(String.IsNullOrEmpty(Item.Value), "", "=" & Item.Value).ToString & "; "
                 ElseIf Item.Domain.TrimStart(CChar(".")).Equals(URI.Host) Then
@@ -747,7 +747,6 @@ Friend Module Extensions
     Public Function Numeric2Bytes(ByVal b As Double) As String
         Dim abbrevs() As String = {"Bytes", "KB", "MB", "GB", "TB", "PB", "EB", "ZB", "YB"}
         Dim result As String = String.Empty
-        b = CDbl(b)
         ' Scans from the largest unit down and stops at the first power of 1024 that b reaches:
         ' 1536 gives 1.5 in KB, shown as "1.50 KB". Values below 1, including 0, match no unit and
         ' return an empty string.
@@ -928,7 +927,7 @@ Friend Module Extensions
         Randomize()
         ' Randomize seeds only VB's Rnd, not System.Random; a new Random is seeded from the clock,
         ' so calls within the same tick return the same value. Next(0, 2) gives 0 or 1.
-        Dim rnd As Integer = CType(New Random().Next(0, 2), Integer)
+        Dim rnd As Integer = New Random().Next(0, 2)
         Result = Sexes(rnd)
         Return Result
     End Function

@@ -27,7 +27,7 @@ Public Class FileDownload
 
     Public Sub Download()
         ' A new cookie container per call, so no cookies carry over from an earlier download.
-        Dim r As System.Net.HttpWebRequest = System.Net.WebRequest.Create(URL) : Cookies = Nothing
+        Dim r As System.Net.HttpWebRequest = System.Net.WebRequest.Create(URL)
         Cookies = New System.Net.CookieContainer
         With r
             .UserAgent = UserAgent : .Accept = Accept
@@ -44,7 +44,7 @@ Public Class FileDownload
         Try
 
             Using w As System.Net.HttpWebResponse = r.GetResponse
-                Dim s As IO.Stream = w.GetResponseStream(), b(1024) As Byte, intSize As Integer = 0
+                Dim s As IO.Stream = w.GetResponseStream(), intSize As Integer = 0
 
                 If IsNothing(w) Then : RaiseEvent Status(Me, StatusID.FAILED) : Return : End If
                 ' An existing file of the same name is deleted before a new one is written.
@@ -53,7 +53,7 @@ Public Class FileDownload
                 Using f As New IO.FileStream(String.Format("{0}\{1}", OutputPath, OutputFilename), IO.FileMode.Create)
                     Dim size As Long = w.ContentLength, length As Integer = 4096, b2(length) As Byte,
                         totalSize As Long,
-                        bCancelled As Boolean, bAborted As Boolean = False
+                        bAborted As Boolean = False
                     RaiseEvent Status(Me, StatusID.DOWNLOADING)
                     intSize = s.Read(b2, 0, length)
                     While intSize > 0

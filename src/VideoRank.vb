@@ -22,7 +22,6 @@ Public Class VideoRank
 
     Public Function Search() As Result
 
-        Dim UsedProxy As Utility.Http.HttpProxy = Nothing
         Dim r As New Result
         Dim count As Integer = 0
 
@@ -32,7 +31,7 @@ Public Class VideoRank
             With Http
                 .ClearCookies()
                 .KeepAlive = False
-                .Proxy = UsedProxy
+                .Proxy = Nothing
                 .SendCookies = True
                 .StoreCookies = True
                 .TimeOut = Program.ConnectionTimeout * 1000
@@ -44,8 +43,8 @@ Public Class VideoRank
             ' before the next page. There is no page limit here.
             Do Until CurrentRank <> 0 Or Active = False
 
-                RaiseEvent Status(Me, String.Format("Searching page ({0})...", CStr(Page)))
-                Dim url As String = String.Format("http://www.youtube.com/results?search_query={0}&page={1}", HttpUtility.UrlEncode(Keyword), CStr(Page))
+                RaiseEvent Status(Me, String.Format("Searching page ({0})...", Page))
+                Dim url As String = String.Format("http://www.youtube.com/results?search_query={0}&page={1}", HttpUtility.UrlEncode(Keyword), Page)
 
                 Dim response As Utility.Http.HttpResponse = Http.GetResponse(Utility.Http.Verb.GET, url, Nothing, Nothing)
                 If Not IsNothing(response.Error) Then

@@ -70,8 +70,8 @@ Public Class frmMain
     ''' </summary>
     Private Sub GetSettings()
         With Me.Settings
-            SetSimultaneousThreads5ToolStripMenuItem.Text = String.Format("Set simultaneous threads ({0})...", CStr(.ThreadCount))
-            SetConnectionTimeout30ToolStripMenuItem.Text = String.Format("Set connection timeout ({0})...", CStr(.ConnectionTimeout))
+            SetSimultaneousThreads5ToolStripMenuItem.Text = String.Format("Set simultaneous threads ({0})...", .ThreadCount)
+            SetConnectionTimeout30ToolStripMenuItem.Text = String.Format("Set connection timeout ({0})...", .ConnectionTimeout)
         End With
     End Sub
 
@@ -469,9 +469,8 @@ Public Class frmMain
     End Sub
 
     Private Sub lstVideos_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lstVideos.ItemChecked
-        Dim Item As ListViewItem = e.Item
         If (lstVideos.CheckedItems.Count > 0) Then
-            tsbRemove.Text = String.Format("Remove ({0})", CStr(lstVideos.CheckedItems.Count))
+            tsbRemove.Text = String.Format("Remove ({0})", lstVideos.CheckedItems.Count)
         Else
             tsbRemove.Text = "Remove All"
         End If
@@ -527,11 +526,9 @@ Public Class frmMain
                     If (.ShowDialog = Windows.Forms.DialogResult.OK) Then
                         If (Not String.IsNullOrEmpty(.FileName)) Then
                             Using Writer As New StreamWriter(.FileName)
-                                Dim Result As String = String.Empty
-
                                 For Each Video As Video In Program.VideoList
                                     ' Writes one "url - rank" line per video, in VideoList order.
-                                    Writer.WriteLine(String.Format(String.Format("{0} - {1}", Video.URL, Video.Rank)))
+                                    Writer.WriteLine(String.Format("{0} - {1}", Video.URL, Video.Rank))
                                 Next
                                 Writer.Close()
                             End Using

@@ -195,9 +195,6 @@ Public Class frmUpdate
     End Sub
 
     Private Sub DownloadFile(ByVal url As String)
-        Dim outputPath As String = Application.StartupPath
-        Dim saveFile As String = String.Format("{0}\{1}", Application.StartupPath, Path.GetFileName(url))
-
         Dim fs As New FileDownload(0)
         With fs
             AddHandler .ProgressChanged, AddressOf OnProgressChanged
