@@ -15,20 +15,13 @@ Namespace Utility
             [GET]
         End Enum
 
-        ''' <summary>
-        ''' A proxy to send the requests through. Nothing keeps the system's default proxy.
-        ''' </summary>
-        Public Class HttpProxy
-            Public Property Address As String = String.Empty
-        End Class
-
         Public Class HttpResponse
             Public Property Html As String = String.Empty
             Public Property [Error] As Exception = Nothing
         End Class
 
         Public Property KeepAlive As Boolean = True
-        Public Property Proxy As HttpProxy = Nothing
+        Public Property Proxy As WebProxy = Nothing ' Nothing keeps the system's default proxy
         Public Property SendCookies As Boolean
         Public Property StoreCookies As Boolean
         Public Property TimeOut As Integer = 100000 'milliseconds
@@ -53,7 +46,7 @@ Namespace Utility
                     .Method = Method.ToString : .KeepAlive = KeepAlive
                     .Timeout = TimeOut : .ReadWriteTimeout = TimeOut
                     If Not String.IsNullOrEmpty(Referer) Then .Referer = Referer
-                    If Not IsNothing(Proxy) Then .Proxy = New WebProxy(Proxy.Address)
+                    If Not IsNothing(Proxy) Then .Proxy = Proxy
                     If Not IsNothing(Headers) Then .Headers.Add(Headers)
                     If SendCookies AndAlso Cookies.Count > 0 Then .Headers.Add("Cookie", GetCookieString(Cookies, Url))
                 End With

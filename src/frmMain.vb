@@ -118,9 +118,8 @@ Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' The row's Tag holds its video, for tsbRemove_Click and IncomingRank.
-    ''' The total shown comes from Program.VideoList,
-    ''' not from the rows.
+    ''' The row's Tag holds its video, for tsbRemove_Click and IncomingRank. The total shown comes
+    ''' from Program.VideoList, not from the rows.
     ''' </summary>
     Public Sub AddVideoToList(ByVal Video As Video)
         ' The first column is a 1-based display number, for example "4" when three rows already

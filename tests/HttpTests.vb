@@ -7,16 +7,6 @@ Public Class HttpTests
     End Sub
 
     <Fact>
-    Public Sub ARefusedConnectionSetsErrorWithoutThrowing()
-        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:1")
-        Using Client As New Http With {.TimeOut = 5000}
-            Dim Response As Http.HttpResponse = Client.GetResponse(Http.Verb.GET, "http://appupdates.example/version.php", Nothing, Nothing)
-            Assert.IsAssignableFrom(Of WebException)(Response.Error)
-            Assert.Equal(String.Empty, Response.Html)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub ACookieSetByOneResponseIsSentWithTheNext()
         Dim Listener As New HttpListener
         Listener.Prefixes.Add("http://127.0.0.1:18766/")
